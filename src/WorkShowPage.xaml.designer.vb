@@ -2,6 +2,7 @@ Option Strict On
 Option Explicit On
 
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>  _
 Partial Public NotInheritable Class WorkShowPage
     Inherits Global.Windows.UI.Xaml.Controls.Page
     Implements Global.Windows.UI.Xaml.Markup.IComponentConnector
