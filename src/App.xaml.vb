@@ -146,7 +146,7 @@ Public NotInheritable Class App
         ' Anchors the pane to the right edge: on a 1366-wide window the left side is 1366 - 346 =
         ' 1020.
         popup.SetValue(Canvas.LeftProperty, (Window.Current.Bounds.Width - POPUP_AREA_WIDTH))
-        popup.SetValue(Canvas.TopProperty, 0)
+        popup.SetValue(Canvas.TopProperty, 0.0)
         popup.IsOpen = True
     End Sub
 

@@ -73,6 +73,8 @@ Public NotInheritable Class MainPage
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub GridView1_SelectionChanged(sender As Object, e As Windows.UI.Xaml.Controls.SelectionChangedEventArgs) Handles GridView1.SelectionChanged
+        ' A cleared selection (index -1) names no author, so the page stays as it is.
+        If GridView1.SelectedIndex < 0 Then Exit Sub
         '640x480対策 「640 x 480」の解像度はサポートされていません
         Dim XI As Int32 = Window.Current.CoreWindow.Bounds.Width 'は取得できる物理ピクセル
         Dim Yi As Int32 = Window.Current.CoreWindow.Bounds.Height

@@ -62,6 +62,8 @@ Public NotInheritable Class WorkShowPage
     ''' work's page.
     ''' </summary>
     Private Sub GridView1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles GridView1.SelectionChanged
+        ' A cleared selection has no work, so the page stays as it is.
+        If GridView1.SelectedItem Is Nothing Then Exit Sub
         Dim wid As Integer
         Dim heg As Integer
         wid = CInt(Window.Current.CoreWindow.Bounds.Width)

@@ -144,10 +144,10 @@ Namespace Windows.UI.Xaml.Controls
             Next
         End Sub
 
-        ''' <summary>Taps item number TEXT.</summary>
+        ''' <summary>Taps item number TEXT; -1 clears the selection, as right-clicking the selected item does.</summary>
         Friend Overrides Sub Act(text As String)
             Dim i As Integer
-            If Integer.TryParse(text, i) AndAlso i >= 0 AndAlso i < Items.Count Then
+            If Integer.TryParse(text, i) AndAlso i >= -1 AndAlso i < Items.Count Then
                 SelectedIndex = i
             Else
                 Console.WriteLine(Name & " has no item " & text & ".")
@@ -170,8 +170,8 @@ Namespace Windows.UI.Xaml.Controls
     End Class
 
     Public NotInheritable Class Canvas
-        Public Shared ReadOnly Property LeftProperty As New DependencyProperty()
-        Public Shared ReadOnly Property TopProperty As New DependencyProperty()
+        Public Shared ReadOnly Property LeftProperty As New DependencyProperty(GetType(Double))
+        Public Shared ReadOnly Property TopProperty As New DependencyProperty(GetType(Double))
     End Class
 
 End Namespace

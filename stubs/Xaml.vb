@@ -160,7 +160,9 @@ Namespace Windows.UI.Xaml
     Public Class DependencyObject
         Private ReadOnly values As New Dictionary(Of DependencyProperty, Object)
 
+        ''' <summary>As the host does, takes only a value of the property's own type: no Integer for a Double.</summary>
         Public Sub SetValue(dp As DependencyProperty, value As Object)
+            If Not dp.PropertyType.IsInstanceOfType(value) Then Throw New ArgumentException("The parameter is incorrect.")
             values(dp) = value
         End Sub
 
@@ -170,6 +172,11 @@ Namespace Windows.UI.Xaml
     End Class
 
     Public NotInheritable Class DependencyProperty
+        Friend ReadOnly PropertyType As Type
+
+        Friend Sub New(propertyType As Type)
+            Me.PropertyType = propertyType
+        End Sub
     End Class
 
     Public Class UIElement

@@ -29,13 +29,17 @@ Public Class AppTests
 
     <Fact>
     Public Sub TappingAnAuthorShowsOnlyTheirWorksAndHidesTheSearchBar()
-        Dim screen = Run("GridView1 1")(1)
+        Dim screens = Run("GridView1 1", "backButton", "GridView1 -1")
+        Dim screen = screens(1)
         Assert.Contains("myFrame: WorkShowPage", screen)
         Assert.Contains("0 作品名=羅生門", screen)
         Assert.Contains("1 作品名=蜘蛛の糸", screen)
         Assert.DoesNotContain("こころ", screen)
         Assert.DoesNotContain("AppBar1", screen)
         Assert.Contains("AppBar2", screen)
+        ' Clearing the author grid's selection opens nothing.
+        Assert.DoesNotContain("myFrame", screens(3))
+        Assert.Contains("AppBar1", screens(3))
     End Sub
 
     <Fact>
@@ -51,9 +55,11 @@ Public Class AppTests
 
     <Fact>
     Public Sub TappingAWorkShowsItsPageInTheWebView()
-        Dim screen = Run("GridView1 0", "GridView1 1")(2)
-        Assert.Contains("myFrame: WebBrowserPage", screen)
-        Assert.Contains("WebView1: https://www.aozora.gr.jp/cards/000148/card752.html", screen)
+        Dim screens = Run("GridView1 0", "GridView1 1", "GridView1 -1")
+        Assert.Contains("myFrame: WebBrowserPage", screens(2))
+        Assert.Contains("WebView1: https://www.aozora.gr.jp/cards/000148/card752.html", screens(2))
+        ' Clearing the works grid's selection leaves the work's page shown.
+        Assert.Contains("WebView1: https://www.aozora.gr.jp/cards/000148/card752.html", screens(3))
     End Sub
 
     <Fact>
