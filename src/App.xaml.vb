@@ -34,7 +34,7 @@ Public NotInheritable Class App
     Protected Overloads Overrides Sub OnLaunched(args As LaunchActivatedEventArgs)
         ' Nothing on first launch; the cast fails if the window holds content that is not a Frame.
         Dim rootFrame As Frame = CType(Window.Current.Content, Frame)
-        SettinsgLoad()  'Settingの読み込み
+        SettingsLoad()  'Settingの読み込み
         ' ウィンドウに既にコンテンツが存在する場合は、アプリケーションの初期化を繰り返さずに、
         ' ウィンドウがアクティブであることだけを確認してください
         If rootFrame Is Nothing Then
@@ -86,7 +86,7 @@ Public NotInheritable Class App
     ''' <summary>
     ''' 設定の読み込み
     ''' </summary>
-    Sub SettinsgLoad()
+    Sub SettingsLoad()
         Dim pane As SettingsPane = SettingsPane.GetForCurrentView
         AddHandler pane.CommandsRequested, AddressOf onCommandsRequested
     End Sub
