@@ -45,9 +45,9 @@ Public NotInheritable Class MainPage
     ''' </param>
     Protected Overrides Sub OnNavigatedTo(e As NavigationEventArgs)
         '640x480対策
-        Dim XI As Int32 = Window.Current.CoreWindow.Bounds.Width 'は取得できる物理ピクセル
-        Dim Yi As Int32 = Window.Current.CoreWindow.Bounds.Height
-        If XI = 1024 AndAlso Yi = 768 Then
+        Dim windowWidth As Int32 = Window.Current.CoreWindow.Bounds.Width 'は取得できる物理ピクセル
+        Dim windowHeight As Int32 = Window.Current.CoreWindow.Bounds.Height
+        If windowWidth = 1024 AndAlso windowHeight = 768 Then
             GridView1.HorizontalAlignment = HorizontalAlignment.Left
             GridView1.Width = 1000
             myFrame.Width = 980
@@ -76,9 +76,9 @@ Public NotInheritable Class MainPage
         ' A cleared selection (index -1) names no author, so the page stays as it is.
         If GridView1.SelectedIndex < 0 Then Exit Sub
         '640x480対策 「640 x 480」の解像度はサポートされていません
-        Dim XI As Int32 = Window.Current.CoreWindow.Bounds.Width 'は取得できる物理ピクセル
-        Dim Yi As Int32 = Window.Current.CoreWindow.Bounds.Height
-        If XI = 1024 AndAlso Yi = 768 Then
+        Dim windowWidth As Int32 = Window.Current.CoreWindow.Bounds.Width 'は取得できる物理ピクセル
+        Dim windowHeight As Int32 = Window.Current.CoreWindow.Bounds.Height
+        If windowWidth = 1024 AndAlso windowHeight = 768 Then
             myFrame.Width = 1000
             myFrame.Height = 720
         End If

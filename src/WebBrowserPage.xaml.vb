@@ -13,13 +13,13 @@ Public NotInheritable Class WebBrowserPage
     Protected Overrides Sub OnNavigatedTo(ByVal e As NavigationEventArgs)
         PageFlag = True
 
-        Dim heg As Integer
-        Dim wid As Integer = CInt(Window.Current.CoreWindow.Bounds.Width)
-        heg = CInt(Window.Current.CoreWindow.Bounds.Height)
+        Dim windowHeight As Integer
+        Dim windowWidth As Integer = CInt(Window.Current.CoreWindow.Bounds.Width)
+        windowHeight = CInt(Window.Current.CoreWindow.Bounds.Height)
 
         ' Only an exact 1024x768 window gets this fixed size; any other size keeps the XAML
         ' layout.
-        If wid = 1024 AndAlso heg = 768 Then
+        If windowWidth = 1024 AndAlso windowHeight = 768 Then
             WebView1.Width = 1024
             WebView1.Height = 720
         End If

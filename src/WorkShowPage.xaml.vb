@@ -20,11 +20,11 @@ Public NotInheritable Class WorkShowPage
 
         PageFlag = False
 
-        Dim heg As Integer
-        Dim wid As Integer = CInt(Window.Current.CoreWindow.Bounds.Width)
-        heg = CInt(Window.Current.CoreWindow.Bounds.Height)
+        Dim windowHeight As Integer
+        Dim windowWidth As Integer = CInt(Window.Current.CoreWindow.Bounds.Width)
+        windowHeight = CInt(Window.Current.CoreWindow.Bounds.Height)
 
-        If wid = 1024 AndAlso heg = 768 Then
+        If windowWidth = 1024 AndAlso windowHeight = 768 Then
             GridView1.HorizontalAlignment = Windows.UI.Xaml.HorizontalAlignment.Left
             GridView1.Width = 1000
             myFrame.Width = 1000
@@ -64,12 +64,12 @@ Public NotInheritable Class WorkShowPage
     Private Sub GridView1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles GridView1.SelectionChanged
         ' A cleared selection has no work, so the page stays as it is.
         If GridView1.SelectedItem Is Nothing Then Exit Sub
-        Dim wid As Integer
-        Dim heg As Integer
-        wid = CInt(Window.Current.CoreWindow.Bounds.Width)
-        heg = CInt(Window.Current.CoreWindow.Bounds.Height)
+        Dim windowWidth As Integer
+        Dim windowHeight As Integer
+        windowWidth = CInt(Window.Current.CoreWindow.Bounds.Width)
+        windowHeight = CInt(Window.Current.CoreWindow.Bounds.Height)
 
-        If wid = 1024 AndAlso heg = 768 Then
+        If windowWidth = 1024 AndAlso windowHeight = 768 Then
             myFrame.Width = 1000
             myFrame.Height = 720
         End If
