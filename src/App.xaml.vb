@@ -154,6 +154,6 @@ Public NotInheritable Class App
     ''' プライバシーポリシーをブラウザで表示する
     ''' </summary>
     Private Async Sub PrivacyPolicyShow()
-        Dim TaskBool As Boolean = Await Windows.System.Launcher.LaunchUriAsync(New Uri("http://privacy.example/privacypolicy.htm"))
+        Await Windows.System.Launcher.LaunchUriAsync(New Uri("http://privacy.example/privacypolicy.htm"))
     End Sub
 End Class

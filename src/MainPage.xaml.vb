@@ -54,8 +54,7 @@ Public NotInheritable Class MainPage
             myFrame.Height = 720
         End If
 
-        Dim strDir As String = "Novel.xml"
-        xmldoc = XElement.Load(strDir)
+        xmldoc = XElement.Load("Novel.xml")
         ' Distinct keeps one entry per author even when the catalogue lists several works by them;
         ' Descendants finds 著者名 elements at any depth.
         For Each a In xmldoc.Descendants("著者名").Select(Function(x) x.Value).Distinct()

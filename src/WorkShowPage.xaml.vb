@@ -29,8 +29,6 @@ Public NotInheritable Class WorkShowPage
             GridView1.Width = 1000
             myFrame.Width = 1000
             myFrame.Height = 720
-        Else
-
         End If
 
         Dim authorName As String = DirectCast(e.Parameter, String)
