@@ -115,10 +115,9 @@ Public NotInheritable Class App
     ''' </summary>
     ''' <param name="command"></param>
     Private Sub onSettingsCommand(ByVal command As Windows.UI.Popups.IUICommand)
-        Dim sc As SettingsCommand = CType(command, SettingsCommand)
         ' Both commands share one handler, so dispatch depends on their Ids staying distinct; an
         ' unmatched Id does nothing.
-        Select Case sc.Id.ToString
+        Select Case command.Id.ToString
             Case SID_About
                 ShowAbout()
             Case PRIVACY_ABOUT

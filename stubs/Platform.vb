@@ -60,6 +60,7 @@ End Namespace
 Namespace Windows.UI.Popups
 
     Public Interface IUICommand
+        ReadOnly Property Id As Object
     End Interface
 
     Public Delegate Sub UICommandInvokedHandler(command As IUICommand)
@@ -111,7 +112,7 @@ Namespace Windows.UI.ApplicationSettings
 
     Public NotInheritable Class SettingsCommand
         Implements IUICommand
-        Public ReadOnly Property Id As Object
+        Public ReadOnly Property Id As Object Implements IUICommand.Id
         Public ReadOnly Property Label As String
         Public ReadOnly Property Invoked As UICommandInvokedHandler
 
